@@ -138,7 +138,7 @@ Public Class OptionsForm
 
         If lstPlaylist.SelectedItem Is Nothing Then Exit Sub
 
-        lstPlaylist.Items.Remove(lstPlaylist.SelectedItem)
+        lstPlaylist.Items.RemoveAt(lstPlaylist.SelectedIndex)
 
         If lstPlaylist.Items.Count > 0 Then
             btnRemovePlaylistEntry.Enabled = True
@@ -201,5 +201,6 @@ Public Class OptionsForm
         Dim f As Form = New AboutBox()
         ' The about box is modal, so this form waits until it closes.
         f.ShowDialog()
+        f.Dispose()
     End Sub
 End Class

@@ -161,9 +161,9 @@ Public Class ScreenSaverFormBoth
                 lblMessage.Text = "Loading " & strCurrentMovieURL & "..."
                 Refresh()
 
-                ' EndsWith here is case-sensitive, so only names ending in lowercase "wmv" go to
-                ' Windows Media Player. Every other name goes to QuickTime.
-                If strCurrentMovieURL.EndsWith("wmv") Then
+                ' Names ending in "wmv", in any case, go to Windows Media Player. Every other name
+                ' goes to QuickTime.
+                If strCurrentMovieURL.EndsWith("wmv", StringComparison.OrdinalIgnoreCase) Then
                     'Load the new movie into the Windows Media Player control
                     wmpMovieControl.URL = strCurrentMovieURL
 

@@ -80,7 +80,7 @@ Public Class ScreenSaverFormQT
                 Me.Refresh()
 
                 'check if the current movie is windows media - if it is skip it
-                If strCurrentMovieURL.EndsWith("wmv") Then
+                If strCurrentMovieURL.EndsWith("wmv", StringComparison.OrdinalIgnoreCase) Then
                     lblMessage.Text = "Can't play " & strCurrentMovieURL & " - Windows Media Player not installed!"
                     Me.Refresh()
                     ' Skipping relies on the timer to move on. If every entry is .wmv, this notice

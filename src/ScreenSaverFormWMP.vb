@@ -108,7 +108,7 @@ Public Class ScreenSaverFormWMP
                 Me.Refresh()
 
                 ' checking the extension
-                If strCurrentMovieURL.EndsWith("wmv") Then
+                If strCurrentMovieURL.EndsWith("wmv", StringComparison.OrdinalIgnoreCase) Then
                     ' Windows Media Player control
                     wmpMovieControl.URL = strCurrentMovieURL
                     wmpMovieControl.Ctlcontrols.previous()

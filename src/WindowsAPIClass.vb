@@ -31,14 +31,14 @@ Public Class WindowsAPIClass
     End Function
 
     ''' <summary>
-    ''' The size of the window, placed at 0,0: a child window's bounds are relative to its parent.
+    ''' The window's bounds in screen coordinates.
     ''' </summary>
     Public Shared Function GetWindowRect(ByVal hwnd As Integer) As Rectangle
         Dim WindowRect As RECT
         If Not GetWindowRectNative(New IntPtr(hwnd), WindowRect) Then
             Throw New System.ComponentModel.Win32Exception(Marshal.GetLastWin32Error())
         End If
-        Return New Rectangle(0, 0, WindowRect.Right - WindowRect.Left, WindowRect.Bottom - WindowRect.Top)
+        Return Rectangle.FromLTRB(WindowRect.Left, WindowRect.Top, WindowRect.Right, WindowRect.Bottom)
     End Function
 
 End Class

@@ -44,7 +44,7 @@ Partial Class MyApplication
 
             ' Only the first two characters are compared, so a switch with a suffix such as
             ' "/c:1234" still matches "/c", and case does not matter.
-            Dim Arg As String = e.CommandLine.Item(0).ToLower(Globalization.CultureInfo.InvariantCulture).Trim.Substring(0, 2)
+            Dim Arg As String = Left(e.CommandLine.Item(0).ToLower(Globalization.CultureInfo.InvariantCulture).Trim, 2)
 
             'Determine what behavior to demonstrate
             Select Case Arg
@@ -67,7 +67,8 @@ Partial Class MyApplication
                             ' The child style is set before SetParent so the form becomes a child
                             ' of the host window rather than a floating top-level window.
                             WindowsAPIClass.SetParent(Me.MainForm.Handle, New IntPtr(IHwnd))
-                            Me.MainForm.Bounds = PreviewRectangle
+                            ' A child's bounds are relative to its parent, so the form is placed at 0,0.
+                            Me.MainForm.Bounds = New Rectangle(Point.Empty, PreviewRectangle.Size)
                         End If
                     Catch
                         Me.MainForm = My.Forms.InvisibleForm

@@ -8,7 +8,7 @@ Public Class ScreenSaverTests
 
     <Fact>
     Public Sub BothPlayersPlayThePlaylistInOrderCentredAndLoop()
-        Dim Movies() As String = MovieFiles("first.mov", "second.wmv")
+        Dim Movies() As String = MovieFiles("first.mov", "second.WMV")
         SetPlaylist(Movies)
         Using Saver As ScreenSaverFormBoth = CType(New TestApplication().Start("/s"), ScreenSaverFormBoth)
             Saver.Show()
@@ -31,7 +31,7 @@ Public Class ScreenSaverTests
 
     <Fact>
     Public Sub QuickTimeOnlySkipsWindowsMediaMovies()
-        Dim Movies() As String = MovieFiles("first.wmv", "second.mov")
+        Dim Movies() As String = MovieFiles("first.WMV", "second.mov")
         SetPlaylist(Movies)
         Using Saver As ScreenSaverFormQT = CType(New TestApplication With {.IsWMPInstalled = False}.Start("/s"), ScreenSaverFormQT)
             Dim Messages As New List(Of String)
@@ -46,7 +46,7 @@ Public Class ScreenSaverTests
 
     <Fact>
     Public Sub WindowsMediaOnlySkipsOtherMovies()
-        Dim Movies() As String = MovieFiles("first.mov", "second.wmv")
+        Dim Movies() As String = MovieFiles("first.mov", "second.WMV")
         SetPlaylist(Movies)
         Using Saver As ScreenSaverFormWMP = CType(New TestApplication With {.IsQTInstalled = False}.Start("/s"), ScreenSaverFormWMP)
             Dim Messages As New List(Of String)

@@ -288,7 +288,7 @@ Public Class ScreenSaverFormBoth
     Private Sub qtMovieControl_QTEvent(ByVal sender As Object, ByVal e As AxQTOControlLib._IQTControlEvents_QTEventEvent) Handles qtMovieControl.QTEvent
         ' Only this event ID starts the switch to the next movie; any other QuickTime event passes
         ' through with the timer left off.
-        If e.eventID = 1835363940 Then
+        If e.eventID = QTOLibrary.QTEventIDsEnum.qtEventMovieDidEnd Then
             Try
                 pnlLoading.Visible = True
                 ' The panel is brought to the front so it covers whichever player was on top.

@@ -63,9 +63,8 @@ Public Class ScreenSaverFormWMP
         Else
             ' if the mouse is moved far enough, shutdown
             ' I'm using 10, so the user can move farther without triggering shutdown
-            Dim tmp As Point = Control.MousePosition
             ' Moving more than 10 pixels from the baseline on either axis closes the screen saver.
-            If Math.Abs(tmp.X - mouseLocation.X) > 10 OrElse _
+            If Math.Abs(Control.MousePosition.X - mouseLocation.X) > 10 OrElse _
                     Math.Abs(Control.MousePosition.Y - mouseLocation.Y) > 10 Then
                 Shutdown()
             End If
@@ -150,8 +149,7 @@ Public Class ScreenSaverFormWMP
         Else
             ' if the mouse is moved far enough, shutdown
             ' I'm using 10, so the user can move farther without triggering shutdown
-            Dim tmp As Point = Control.MousePosition
-            If Math.Abs(tmp.X - mouseLocation.X) > 10 OrElse _
+            If Math.Abs(Control.MousePosition.X - mouseLocation.X) > 10 OrElse _
                     Math.Abs(Control.MousePosition.Y - mouseLocation.Y) > 10 Then
                 Shutdown()
             End If
